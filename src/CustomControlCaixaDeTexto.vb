@@ -1,4 +1,4 @@
-Imports LandaRia.Commons
+Imports InovarAlunos.Commons
 Public Class CustomControlCaixaDeTexto
     Implements EuRespondoPerguntas
 

@@ -17,7 +17,7 @@ Public Class CustomControlCodigoPostal
         txtCP4.Enabled = Not isReadOnly
         txtCP3.Enabled = Not isReadOnly
         obrigatorio = obrigatoria
-        Dim cp = GalmelioServices.Candidaturas.CandidaturasHelper.GetDadosCodigoPostalFromString(valor)
+        Dim cp = InovarServices.Candidaturas.CandidaturasHelper.GetDadosCodigoPostalFromString(valor)
         txtCP4.Text = cp.Item1
         txtCP3.Text = cp.Item2
         txtLocalidade.Text = cp.Item3
@@ -87,7 +87,7 @@ Public Class CustomControlCodigoPostal
         Me.txtLocalidade.Text = ""
 
 
-        Dim LocalidadeCP As New GalmelioServices.GLOBAL_.UtilService
+        Dim LocalidadeCP As New InovarServices.GLOBAL_.UtilService
         Dim localid = LocalidadeCP.ValidaCodigoPostal(Me.txtCP4.Text, Me.txtCP3.Text, Me.txtLocalidade.Text)
         ' An empty result means the code was not found; elements 2 and 3 hold the second part and
         ' the locality.

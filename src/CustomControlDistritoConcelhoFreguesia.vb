@@ -1,6 +1,6 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioServices.GLOBAL_
-Imports GalmelioServices.Candidaturas.Models
+Imports InovarServices.GLOBAL_
+Imports InovarServices.Candidaturas.Models
 
 ''' <summary>
 ''' Question control for a place given as district, municipality and parish, answered as one

@@ -1,11 +1,11 @@
 Imports Gizmox.WebGUI.Forms
-Imports TalroZo.Candidaturas
-Imports LandaRia.Commons
+Imports InovarServices.Candidaturas
+Imports InovarAlunos.Commons
 
 Public Class JConfigDocumentosCandidaturas
 
     Public Sub PopulateForm()
-        DGCApagar.Image = LandaRia.EmbeddedResources.MyResources.GetIcon(LandaRia.EmbeddedResources.MyResourcesIcons.Apagar)
+        DGCApagar.Image = InovarAlunos.EmbeddedResources.MyResources.GetIcon(InovarAlunos.EmbeddedResources.MyResourcesIcons.Apagar)
         DGCApagar.ImageLayout = DataGridViewImageCellLayout.Stretch
         DGCApagar.ToolTipText = "Apagar"
         DGCApagar.ValuesAreIcons = True

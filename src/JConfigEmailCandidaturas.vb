@@ -1,9 +1,9 @@
-Imports MilaLia.Core.Web
-Imports TalroZo.Candidaturas
-Imports TalroZo.Candidaturas.Models
-Imports LandaRia.EmbeddedResources
-Imports LandaRia.Commons.Utils
-Imports TalroZo
+Imports InovarMais.Core.Web
+Imports InovarServices.Candidaturas
+Imports InovarServices.Candidaturas.Models
+Imports InovarAlunos.EmbeddedResources
+Imports InovarAlunos.Commons.Utils
+Imports InovarServices
 Imports Gizmox.WebGUI.Common.Resources
 Imports Gizmox.WebGUI.Forms
 

@@ -1,4 +1,4 @@
-Imports GalmelioServices
+Imports InovarServices
 
 Public Class MenuCandidaturas
 
@@ -7,6 +7,6 @@ Public Class MenuCandidaturas
 
         Me.GestaoCandidatura1.PopulateForm()
         ' Questionnaire tab gets the extra-data configuration for the session's school year.
-        Me.GestaoFormularioDeCandidatura1.PopulateForm(GalmelioServices.Candidaturas.ConfigDadosExtraPreInscricao.Get(ano_lectivo))
+        Me.GestaoFormularioDeCandidatura1.PopulateForm(InovarServices.Candidaturas.ConfigDadosExtraPreInscricao.Get(ano_lectivo))
     End Sub
 End Class
