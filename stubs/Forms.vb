@@ -115,12 +115,20 @@ Namespace Gizmox.WebGUI.Forms
         Public Property CustomStyle As String
     End Class
 
+    ''' <summary>Panels sit in flow layouts with no margin, as the designer placed them.</summary>
     Public Class Panel
         Inherits SWF.Panel
+        Public Sub New()
+            Margin = SWF.Padding.Empty
+        End Sub
     End Class
 
+    ''' <summary>Grows to show all of its content, as the web host's flow panel does.</summary>
     Public Class FlowLayoutPanel
         Inherits SWF.FlowLayoutPanel
+        Public Sub New()
+            AutoSize = True
+        End Sub
     End Class
 
     Public Class GroupBox
