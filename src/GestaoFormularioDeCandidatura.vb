@@ -141,7 +141,14 @@ Public Class GestaoFormularioDeCandidatura
 			q.Seccoes.FirstOrDefault(Function(x) x.Seccao = p.Seccao).Perguntas.Add(p)
 			Me.AddItemToListView(p, p.Seccao)
 		Else
-			pupdate = p
+			' The edited question is the stored one. Moved to another section, it goes to its end.
+			Dim antiga = GetSeccao(p)
+			If antiga.Seccao <> p.Seccao Then
+				antiga.Perguntas.Remove(p)
+				Dim perguntas = q.Seccoes.First(Function(x) x.Seccao = p.Seccao).Perguntas
+				p.Ordem = If(perguntas.Any(), perguntas.Max(Function(x) x.Ordem) + 1, 1)
+				perguntas.Add(p)
+			End If
 			FillListView()
 		End If
 		' Saved on both the new and the existing path.

@@ -82,8 +82,7 @@ Public Class JInserirEditarPergunta
             Return
         End If
         p.Pergunta = txtPergunta.Text
-        ' Every save sets Ordem to 0 and Ativa to True, whatever they held before.
-        p.Ordem = 0
+        ' Every save sets Ativa to True, whatever it held before. Ordem is given by the caller.
         p.Seccao = seccao
         p.RespostaObrigatoria = cbRespostaObrigatoria.Checked
         p.Tipo = CType(cbxTipoDeReposta.SelectedValue, TipoReposta)
@@ -92,6 +91,8 @@ Public Class JInserirEditarPergunta
         ' The grid is the source of the options on save; p.Opcoes is replaced by its rows in
         ' order.
         For Each linha As DataGridViewRow In dgvOpcoes.Rows
+            ' The grid's empty row for typing a new option is not an option.
+            If linha.IsNewRow Then Continue For
             Dim cellValue = linha.Cells(0).Value
             linhas.Add(CStr(cellValue))
         Next
