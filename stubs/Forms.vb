@@ -97,6 +97,26 @@ Namespace Gizmox.WebGUI.Forms
     Public Class ComboBox
         Inherits SWF.ComboBox
         Public Property AllowDrag As Boolean
+
+        ''' <summary>
+        ''' Selects the item whose value equals the given one taken as the value's type, so that an
+        ''' enum selects the item that holds its number, as in the web host; none when there is none.
+        ''' </summary>
+        Public Shadows Property SelectedValue As Object
+            Get
+                Return MyBase.SelectedValue
+            End Get
+            Set(value As Object)
+                For i = 0 To Items.Count - 1
+                    Dim v = FilterItemOnProperty(Items(i), ValueMember)
+                    If Equals(v, value) OrElse (TypeOf value Is IConvertible AndAlso v IsNot Nothing AndAlso Equals(v, Convert.ChangeType(value, v.GetType()))) Then
+                        SelectedIndex = i
+                        Return
+                    End If
+                Next
+                SelectedIndex = -1
+            End Set
+        End Property
     End Class
 
     Public Module ComboBoxItems
