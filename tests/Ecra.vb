@@ -62,8 +62,32 @@ Public Module Ecra
     End Sub
 
     Public Sub ClicarCelula(grelha As DataGridView, coluna As Integer, linha As Integer)
-        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic) _
-            .Invoke(grelha, {New DataGridViewCellEventArgs(coluna, linha)})
+        Invocar(grelha, "OnCellClick", New DataGridViewCellEventArgs(coluna, linha))
     End Sub
+
+    ''' <summary>
+    ''' Does what the host does on a user's gesture that code cannot make: a double click, a key,
+    ''' a drop of one row on another (ListView.DropItem).
+    ''' </summary>
+    Public Sub Invocar(alvo As Object, metodo As String, ParamArray args As Object())
+        Dim t = alvo.GetType()
+        Dim m As MethodInfo = Nothing
+        While m Is Nothing
+            m = t.GetMethod(metodo, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        m.Invoke(alvo, args)
+    End Sub
+
+    ''' <summary>The control that a list row shows in that cell (1 is the first column).</summary>
+    Public Function ControloNaCelula(item As ListViewItem, coluna As Integer) As Control
+        Dim f = item.GetType().GetField("HostedControls", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Return CType(CType(f.GetValue(item), IDictionary)(coluna), Control)
+    End Function
+
+    ''' <summary>A control of the window by its name, for those the form keeps private.</summary>
+    Public Function Achar(Of T As Control)(pai As Control, nome As String) As T
+        Return CType(pai.Controls.Find(nome, True).Single(), T)
+    End Function
 
 End Module
