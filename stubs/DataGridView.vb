@@ -68,8 +68,7 @@ Namespace Gizmox.WebGUI.Forms
     End Class
 
     ''' <summary>
-    ''' A grid cell as the project sees it. The cells of the stand-in columns implement it, so any
-    ''' cell of a stand-in grid converts to it.
+    ''' A grid cell as the project sees it: the icon cells that it sets implement it.
     ''' </summary>
     Public Interface DataGridViewCell
         Property Value As Object
@@ -90,7 +89,7 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridViewTextBoxColumn
         Inherits DataGridViewColumn
         Public Sub New()
-            MyBase.New(New DataGridViewTextBoxCell())
+            MyBase.New(New SWF.DataGridViewTextBoxCell())
             SortMode = SWF.DataGridViewColumnSortMode.Automatic
         End Sub
     End Class
@@ -98,7 +97,7 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridViewCheckBoxColumn
         Inherits DataGridViewColumn
         Public Sub New()
-            MyBase.New(New DataGridViewCheckBoxCell())
+            MyBase.New(New SWF.DataGridViewCheckBoxCell())
             DefaultCellStyle.Alignment = SWF.DataGridViewContentAlignment.MiddleCenter
         End Sub
     End Class
@@ -115,48 +114,6 @@ Namespace Gizmox.WebGUI.Forms
         Public Property ImageLayout As DataGridViewImageCellLayout
         Public Property ValuesAreIcons As Boolean
         Public Property IsExcludedFromColumnChooser As Boolean
-    End Class
-
-    Friend Class DataGridViewTextBoxCell
-        Inherits SWF.DataGridViewTextBoxCell
-        Implements DataGridViewCell
-        Private Property C_Value As Object Implements DataGridViewCell.Value
-            Get
-                Return Value
-            End Get
-            Set(v As Object)
-                Value = v
-            End Set
-        End Property
-        Private Property C_ToolTipText As String Implements DataGridViewCell.ToolTipText
-            Get
-                Return ToolTipText
-            End Get
-            Set(v As String)
-                ToolTipText = v
-            End Set
-        End Property
-    End Class
-
-    Friend Class DataGridViewCheckBoxCell
-        Inherits SWF.DataGridViewCheckBoxCell
-        Implements DataGridViewCell
-        Private Property C_Value As Object Implements DataGridViewCell.Value
-            Get
-                Return Value
-            End Get
-            Set(v As Object)
-                Value = v
-            End Set
-        End Property
-        Private Property C_ToolTipText As String Implements DataGridViewCell.ToolTipText
-            Get
-                Return ToolTipText
-            End Get
-            Set(v As String)
-                ToolTipText = v
-            End Set
-        End Property
     End Class
 
     ''' <summary>

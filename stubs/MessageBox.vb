@@ -25,13 +25,6 @@ Namespace Gizmox.WebGUI.Forms
                 Case MessageBoxButtons.YesNo
                     answers.Add(Tuple.Create("Sim", SWF.DialogResult.Yes))
                     answers.Add(Tuple.Create("Não", SWF.DialogResult.No))
-                Case MessageBoxButtons.YesNoCancel
-                    answers.Add(Tuple.Create("Sim", SWF.DialogResult.Yes))
-                    answers.Add(Tuple.Create("Não", SWF.DialogResult.No))
-                    answers.Add(Tuple.Create("Cancelar", SWF.DialogResult.Cancel))
-                Case MessageBoxButtons.OKCancel
-                    answers.Add(Tuple.Create("OK", SWF.DialogResult.OK))
-                    answers.Add(Tuple.Create("Cancelar", SWF.DialogResult.Cancel))
                 Case Else
                     answers.Add(Tuple.Create("OK", SWF.DialogResult.OK))
             End Select
