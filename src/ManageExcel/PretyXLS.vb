@@ -38,6 +38,8 @@ Namespace Global.ManageExcel
                 row.HeightInPoints = altura
                 Dim c = 0
                 For Each celula In linha
+                    ' A cell that spans no column (a title over nothing) takes no place.
+                    If celula.Colunas < 1 Then Continue For
                     Dim chave = celula.Cor & "|" & celula.Alinhamento
                     If Not estilos.ContainsKey(chave) Then
                         Dim estilo = workbook.CreateCellStyle()
@@ -52,7 +54,7 @@ Namespace Global.ManageExcel
                     cell.SetCellValue(celula.Text)
                     cell.CellStyle = estilos(chave)
                     If celula.Colunas > 1 Then sheet.AddMergedRegion(New CellRangeAddress(r, r, c, c + celula.Colunas - 1))
-                    c += Math.Max(celula.Colunas, 1)
+                    c += celula.Colunas
                 Next
                 r += 1
             Next
