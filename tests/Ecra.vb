@@ -27,6 +27,9 @@ Public Module Ecra
         cfg.AppSettings.Settings(chave).Value = valor
         cfg.Save(ConfigurationSaveMode.Modified)
         ConfigurationManager.RefreshSection("appSettings")
+        ' Mono's RefreshSection keeps what it read: its cached configuration is dropped too.
+        Dim sistema = GetType(ConfigurationManager).GetField("configSystem", BindingFlags.NonPublic Or BindingFlags.Static)?.GetValue(Nothing)
+        sistema?.GetType().GetField("cfg", BindingFlags.NonPublic Or BindingFlags.Instance)?.SetValue(sistema, Nothing)
     End Sub
 
     ''' <summary>The main window, made as the program's start makes it.</summary>
