@@ -67,6 +67,16 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.Form
         Public Property CustomTemplate As String
 
+        ''' <summary>The web host's window size is that of its content; the title bar comes on top.</summary>
+        Public Shadows Property Size As Size
+            Get
+                Return ClientSize
+            End Get
+            Set(value As Size)
+                ClientSize = value
+            End Set
+        End Property
+
         ''' <summary>A web host never blocks: the form is shown modeless and the call returns at once.</summary>
         Public Shadows Function ShowDialog() As Gizmox.WebGUI.Forms.DialogResult
             Show()
