@@ -63,10 +63,7 @@ Namespace Global.InovarServices.Candidaturas.Models
 
         ''' <summary>The answer to that question, "" when not answered.</summary>
         Friend Function GetResposta(uid As String) As String
-            If Questionario Is Nothing OrElse Questionario.Respostas Is Nothing Then Return ""
-            Dim resposta As String = Nothing
-            If Questionario.Respostas.TryGetValue(uid, resposta) AndAlso resposta IsNot Nothing Then Return resposta
-            Return ""
+            Return If(Questionario?.Respostas.Try(uid, ""), "")
         End Function
 
     End Class
