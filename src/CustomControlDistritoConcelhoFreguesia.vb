@@ -37,7 +37,7 @@ Public Class CustomControlDistritoConcelhoFreguesia
 	End Function
 
 	Function FaltaResposta() As Boolean Implements EuRespondoPerguntas.FaltaResposta
-		If obrigatorio AndAlso cbxDistrito.SelectedValue Is Nothing AndAlso cbxConcelho.SelectedValue.SelectedValue Is Nothing AndAlso cbxFreguesia Is Nothing Then Return True
+		If obrigatorio AndAlso cbxDistrito.SelectedValue Is Nothing AndAlso cbxConcelho.SelectedValue Is Nothing AndAlso cbxFreguesia.SelectedValue Is Nothing Then Return True
 		Return False
 	End Function
 

@@ -214,8 +214,8 @@ Public Class GestaoCandidatura : Inherits InovarMais.Core.Web.UserControlBase
 
 
                         ' The tax number is read from the answer stored under this fixed question
-                        ' key. CriaIdentificacao reads the same key.
-                        Dim nif = candidatura.Questionario.Respostas("df1fdef6-c871-443d-9dc9-c85c7d3f5679")
+                        ' key, "" when there is none. CriaIdentificacao reads the same key.
+                        Dim nif = candidatura.Questionario.Respostas.Try("df1fdef6-c871-443d-9dc9-c85c7d3f5679", "")
                         Dim AlunoCNif = PreInscricoesService.GetAlunoComNIF(nif)
 
                         ' If a student already has this tax number, the existing record is updated
@@ -288,7 +288,7 @@ Public Class GestaoCandidatura : Inherits InovarMais.Core.Web.UserControlBase
     Private Sub CriaIdentificacao(ByVal dto As Candidatura, ByVal numeroProcesso As Integer, ByVal idAluno As Integer)
         Try
 
-            Dim nif As String = dto.Questionario.Respostas("df1fdef6-c871-443d-9dc9-c85c7d3f5679")
+            Dim nif As String = dto.Questionario.Respostas.Try("df1fdef6-c871-443d-9dc9-c85c7d3f5679", "")
             Dim s = SessionHelper.GetFromSession
             Dim IP As String = General.GetCallerIP(Me)
             InovarServices.Candidaturas.PreInscricoesService.ConverterParaIdent(idAluno, dto, s.User.Username, IP, GUID_LOG_MENU, s.User.ID, Vars.SingularCases.PodeEditarNumeroProcessoNovoAluno, numeroProcesso)

@@ -123,10 +123,10 @@ Public Class GestaoFormularioDeCandidatura
 	Private Sub NovaLinha(seccao As String, p As ConfiguracaoPerguntas)
 
 		' A section name not yet in q becomes a new section after the last one. For example,
-		' sections with Ordem 1 to 3 give the new one Ordem 4.
+		' sections with Ordem 1 to 3 give the new one Ordem 4; the first section gets Ordem 1.
 		Dim s = q.Seccoes.FirstOrDefault(Function(x) x.Seccao = p.Seccao)
 		If s Is Nothing Then
-			Dim smaxOrdem = q.Seccoes.Max(Function(x) x.Ordem) + 1
+			Dim smaxOrdem = If(q.Seccoes.Any(), q.Seccoes.Max(Function(x) x.Ordem) + 1, 1)
 			q.Seccoes.Add(New ConfiguracaoSeccoes With {.Seccao = p.Seccao, .Ordem = smaxOrdem})
 		End If
 
@@ -139,7 +139,7 @@ Public Class GestaoFormularioDeCandidatura
 			Dim maxOrdem = If(perguntas.Any(), perguntas.Max(Function(x) x.Ordem) + 1, 1)
 			p.Ordem = maxOrdem
 			q.Seccoes.FirstOrDefault(Function(x) x.Seccao = p.Seccao).Perguntas.Add(p)
-			Me.AddItemToListView(p, p.Seccao)
+			FillListView()
 		Else
 			' The edited question is the stored one. Moved to another section, it goes to its end.
 			Dim antiga = GetSeccao(p)

@@ -164,8 +164,8 @@ Public Class JInserirEditarPergunta
         Dim indexRegisto As Integer = e.RowIndex
 
         ' Column 1 is the delete icon column, so this depends on the column order set in the
-        ' designer.
-        If e.ColumnIndex = 1 Then 'significa que o utilizador clicou na imagem
+        ' designer. Its header and the empty row for a new option hold no option to delete.
+        If e.ColumnIndex = 1 AndAlso e.RowIndex >= 0 AndAlso Not dgvOpcoes.Rows(e.RowIndex).IsNewRow Then 'significa que o utilizador clicou na imagem
             MyMsg.YN("Deseja remover o registo selecionado?", AddressOf RemoverRegistoSelecionado, indexRegisto)
         End If
     End Sub

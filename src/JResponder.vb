@@ -16,7 +16,7 @@ Public Class JResponder
 
     Public Sub PopulateForm(q As Questionario, c As Candidatura, isReadOnly As Boolean)
         Me.q = q
-        Me._isReadOnly = _isReadOnly
+        Me._isReadOnly = isReadOnly
 
         Dim wrapwidth As Integer = pnlWrap.Width
 

@@ -26,8 +26,15 @@ Namespace Gizmox.WebGUI.Forms
         Public Shadows Event ColumnStateChanged(sender As Object, e As DataGridViewColumnStateChangedEventArgs)
 
         Protected Overrides Sub OnCellClick(e As SWF.DataGridViewCellEventArgs)
-            MyBase.OnCellClick(e)
+            ' Mono's own handling knows no cell at row -1, the header's.
+            If e.RowIndex >= 0 Then MyBase.OnCellClick(e)
             RaiseEvent CellClick(Me, If(TryCast(e, DataGridViewCellEventArgs), New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex)))
+        End Sub
+
+        ''' <summary>A click on a column's header is a click on its cell at row -1, as in the web host.</summary>
+        Protected Overrides Sub OnColumnHeaderMouseClick(e As SWF.DataGridViewCellMouseEventArgs)
+            MyBase.OnColumnHeaderMouseClick(e)
+            OnCellClick(New DataGridViewCellEventArgs(e.ColumnIndex, -1))
         End Sub
 
         Protected Overrides Sub OnCellValueChanged(e As SWF.DataGridViewCellEventArgs)

@@ -111,6 +111,14 @@ Public Class CandidaturasTests
         Assert.Equal("_aproved", Celula(g, IDENT, 0))
         ClicarCelula(Grelha(g), IDENT, 0)
         Assert.Null(Mensagem())
+
+        ' With the tax-number question switched off, an application has no answer to it.
+        Nova("Rui Costa", nif:=Nothing)
+        g = Abrir()
+        ClicarCelula(Grelha(g), IDENT, 1)
+        Responder("Sim")
+        Assert.Equal("Identificação criada com sucesso", Mensagem())
+        Assert.Equal({"Ana Silva", "Rui Costa"}, AlunoService.Ler().Select(Function(x) x.Nome))
     End Sub
 
     <Fact>

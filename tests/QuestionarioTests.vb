@@ -76,6 +76,10 @@ Public Class QuestionarioTests
         Achar(Of Button)(f, "btnAdicionaOpcao").PerformClick()
         ClicarCelula(f.dgvOpcoes, 1, 1)
         Responder("Sim")
+        ' The delete column's header and the empty row for a new option delete nothing.
+        ClicarCelula(f.dgvOpcoes, 1, -1)
+        ClicarCelula(f.dgvOpcoes, 1, 2)
+        Assert.Null(Mensagem())
         Achar(Of Button)(f, "btnGravar").PerformClick()
 
         Dim nova = Linha(gf, "Alergias")
@@ -88,6 +92,21 @@ Public Class QuestionarioTests
 
         Reiniciar2()
         Assert.Equal("Saúde|Alergias", Linhas(Separador()).Last())
+    End Sub
+
+    <Fact>
+    Public Sub NumQuestionarioSemSeccoesAcrescentarJuntaCadaPerguntaASuaSeccao()
+        ConfigDadosExtraPreInscricao.Save(2026, New Questionario With {.UID = "vazio", .AnoLetivo = 2026})
+        Dim gf = Separador()
+        For Each sp In {"Aluno|Peso", "Saúde|Alergias", "Aluno|Altura"}
+            gf.Button1.PerformClick()
+            Dim f = Aberto(Of JInserirEditarPergunta)()
+            f.cbxSeccao.Text = sp.Split("|"c)(0)
+            f.txtPergunta.Text = sp.Split("|"c)(1)
+            Achar(Of Button)(f, "btnGravar").PerformClick()
+        Next
+        Assert.Equal({"Aluno|Peso", "Aluno|Altura", "Saúde|Alergias"}, Linhas(gf))
+        Assert.Equal({1, 2}, ConfigDadosExtraPreInscricao.Get(2026).Seccoes.Select(Function(s) s.Ordem))
     End Sub
 
     ''' <summary>Closes the windows but keeps the data, as quitting the program does.</summary>

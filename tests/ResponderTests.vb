@@ -63,6 +63,18 @@ Public Class ResponderTests
         Assert.Contains("Aluno - Ano de escolaridade", m)
         Assert.Contains("Encarregado de educação - Encarregado de educação", m)
         Assert.Empty(PreInscricoesService.GetAll(2026))
+
+        Responder("OK")
+        ' A required place with no district, municipality or parish selected is missing too.
+        Dim q = ConfigDadosExtraPreInscricao.Get(2026)
+        q.Seccoes.SelectMany(Function(s) s.Perguntas).Single(Function(p) p.UID = Candidatura.UID_NATURALIDADE).RespostaObrigatoria = True
+        ConfigDadosExtraPreInscricao.Save(2026, q)
+        f = PreVisualizar()
+        Preenche(f, "123456789")
+        Pergunta(Of CustomControlDistritoConcelhoFreguesia)(f, Candidatura.UID_NATURALIDADE).cbxDistrito.SelectedIndex = -1
+        f.btnGravar.PerformClick()
+        Assert.Equal("Falta preencher campos de preenchimento obrigatórios." & vbCrLf & "Aluno - ", Mensagem())
+        Assert.Empty(PreInscricoesService.GetAll(2026))
     End Sub
 
     <Fact>
