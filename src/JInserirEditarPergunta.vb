@@ -165,7 +165,7 @@ Public Class JInserirEditarPergunta
 
         ' Column 1 is the delete icon column, so this depends on the column order set in the
         ' designer. Its header and the empty row for a new option hold no option to delete.
-        If e.ColumnIndex = 1 AndAlso e.RowIndex >= 0 AndAlso Not dgvOpcoes.Rows(e.RowIndex).IsNewRow Then 'significa que o utilizador clicou na imagem
+        If e.ColumnIndex = 1 AndAlso Not dgvOpcoes.SkipCellClick(e) AndAlso Not dgvOpcoes.Rows(e.RowIndex).IsNewRow Then 'significa que o utilizador clicou na imagem
             MyMsg.YN("Deseja remover o registo selecionado?", AddressOf RemoverRegistoSelecionado, indexRegisto)
         End If
     End Sub
