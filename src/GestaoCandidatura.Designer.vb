@@ -34,7 +34,7 @@ Partial Class GestaoCandidatura
         Me.DGCCriaIdentificacao = New Gizmox.WebGUI.Forms.DataGridViewImageColumn()
         Me.DGCScrool = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn()
         Me.cbxFiltraAno = New Gizmox.WebGUI.Forms.ComboBox()
-        Me.Button1 = New Gizmox.WebGUI.Forms.Button()
+        Me.btnExportarExcel = New Gizmox.WebGUI.Forms.Button()
         Me.btnCorrigirBug = New Gizmox.WebGUI.Forms.Button()
         Me.cbxFiltraAnoLetivo = New Gizmox.WebGUI.Forms.ComboBox()
         Me.BarraImpressoesBasico2 = New EnsinoBasico.BarraImpressoesBasico()
@@ -166,14 +166,14 @@ Partial Class GestaoCandidatura
         Me.cbxFiltraAno.Size = New System.Drawing.Size(48, 21)
         Me.cbxFiltraAno.TabIndex = 2
         '
-        'Button1
+        'btnExportarExcel
         '
-        Me.Button1.CustomTemplate = "BtExcel_Style"
-        Me.Button1.Location = New System.Drawing.Point(941, 28)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(25, 23)
-        Me.Button1.TabIndex = 5
-        Me.Button1.Text = "Button1"
+        Me.btnExportarExcel.CustomTemplate = "BtExcel_Style"
+        Me.btnExportarExcel.Location = New System.Drawing.Point(941, 28)
+        Me.btnExportarExcel.Name = "btnExportarExcel"
+        Me.btnExportarExcel.Size = New System.Drawing.Size(25, 23)
+        Me.btnExportarExcel.TabIndex = 5
+        Me.btnExportarExcel.Text = "Button1"
         '
         'btnCorrigirBug
         '
@@ -212,7 +212,7 @@ Partial Class GestaoCandidatura
         '
         Me.Controls.Add(Me.cbxFiltraAnoLetivo)
         Me.Controls.Add(Me.btnCorrigirBug)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnExportarExcel)
         Me.Controls.Add(Me.BarraImpressoesBasico2)
         Me.Controls.Add(Me.cbxFiltraAno)
         Me.Controls.Add(Me.DGCandidaturas)
@@ -231,7 +231,7 @@ Partial Class GestaoCandidatura
     Friend WithEvents DGCCriaIdentificacao As Gizmox.WebGUI.Forms.DataGridViewImageColumn
     Friend WithEvents dgcConsultar As Gizmox.WebGUI.Forms.DataGridViewImageColumn
     Friend WithEvents BarraImpressoesBasico2 As EnsinoBasico.BarraImpressoesBasico
-    Friend WithEvents Button1 As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents btnExportarExcel As Gizmox.WebGUI.Forms.Button
     Private WithEvents btnCorrigirBug As Gizmox.WebGUI.Forms.Button
     Friend WithEvents DGCData As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DGCAnoLetivo As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn

@@ -417,7 +417,7 @@ Public Class GestaoCandidatura : Inherits InovarMais.Core.Web.UserControlBase
     End Sub
 
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub btnExportarExcel_Click(sender As Object, e As EventArgs) Handles btnExportarExcel.Click
         Generate_Excel()
     End Sub
 

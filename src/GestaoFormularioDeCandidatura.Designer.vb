@@ -26,10 +26,10 @@ Partial Class GestaoFormularioDeCandidatura
         Me.colApagar = New Gizmox.WebGUI.Forms.ColumnHeader()
         Me.ColumnHeader1 = New Gizmox.WebGUI.Forms.ColumnHeader()
         Me.lvConfig = New Gizmox.WebGUI.Forms.ListView()
-        Me.Button1 = New Gizmox.WebGUI.Forms.Button()
-        Me.bntPreview = New Gizmox.WebGUI.Forms.Button()
+        Me.btnAdicionarPergunta = New Gizmox.WebGUI.Forms.Button()
+        Me.btnPreview = New Gizmox.WebGUI.Forms.Button()
         Me.btnConfigEmail = New Gizmox.WebGUI.Forms.Button()
-        Me.Button2 = New Gizmox.WebGUI.Forms.Button()
+        Me.btnDocumentos = New Gizmox.WebGUI.Forms.Button()
         Me.ColumnHeader2 = New Gizmox.WebGUI.Forms.ColumnHeader()
         Me.ContextMenu1 = New Gizmox.WebGUI.Forms.ContextMenu()
         Me.miSubirSeccao = New Gizmox.WebGUI.Forms.MenuItem()
@@ -100,31 +100,31 @@ Partial Class GestaoFormularioDeCandidatura
         Me.lvConfig.Size = New System.Drawing.Size(994, 433)
         Me.lvConfig.TabIndex = 0
         '
-        'Button1
+        'btnAdicionarPergunta
         '
-        Me.Button1.BackColor = System.Drawing.Color.White
-        Me.Button1.CustomStyle = "F"
-        Me.Button1.FlatStyle = Gizmox.WebGUI.Forms.FlatStyle.Flat
-        Me.Button1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button1.ForeColor = System.Drawing.Color.Blue
-        Me.Button1.Location = New System.Drawing.Point(9, 23)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(143, 23)
-        Me.Button1.TabIndex = 1
-        Me.Button1.Text = "Adicionar pergunta"
+        Me.btnAdicionarPergunta.BackColor = System.Drawing.Color.White
+        Me.btnAdicionarPergunta.CustomStyle = "F"
+        Me.btnAdicionarPergunta.FlatStyle = Gizmox.WebGUI.Forms.FlatStyle.Flat
+        Me.btnAdicionarPergunta.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnAdicionarPergunta.ForeColor = System.Drawing.Color.Blue
+        Me.btnAdicionarPergunta.Location = New System.Drawing.Point(9, 23)
+        Me.btnAdicionarPergunta.Name = "btnAdicionarPergunta"
+        Me.btnAdicionarPergunta.Size = New System.Drawing.Size(143, 23)
+        Me.btnAdicionarPergunta.TabIndex = 1
+        Me.btnAdicionarPergunta.Text = "Adicionar pergunta"
         '
-        'bntPreview
+        'btnPreview
         '
-        Me.bntPreview.BackColor = System.Drawing.Color.White
-        Me.bntPreview.CustomStyle = "F"
-        Me.bntPreview.FlatStyle = Gizmox.WebGUI.Forms.FlatStyle.Flat
-        Me.bntPreview.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.bntPreview.ForeColor = System.Drawing.Color.Blue
-        Me.bntPreview.Location = New System.Drawing.Point(170, 23)
-        Me.bntPreview.Name = "bntPreview"
-        Me.bntPreview.Size = New System.Drawing.Size(143, 23)
-        Me.bntPreview.TabIndex = 1
-        Me.bntPreview.Text = "Pré visualizar"
+        Me.btnPreview.BackColor = System.Drawing.Color.White
+        Me.btnPreview.CustomStyle = "F"
+        Me.btnPreview.FlatStyle = Gizmox.WebGUI.Forms.FlatStyle.Flat
+        Me.btnPreview.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnPreview.ForeColor = System.Drawing.Color.Blue
+        Me.btnPreview.Location = New System.Drawing.Point(170, 23)
+        Me.btnPreview.Name = "btnPreview"
+        Me.btnPreview.Size = New System.Drawing.Size(143, 23)
+        Me.btnPreview.TabIndex = 1
+        Me.btnPreview.Text = "Pré visualizar"
         '
         'btnConfigEmail
         '
@@ -140,19 +140,19 @@ Partial Class GestaoFormularioDeCandidatura
         Me.btnConfigEmail.Text = "Destinatários"
         Me.btnConfigEmail.Visible = False
         '
-        'Button2
+        'btnDocumentos
         '
-        Me.Button2.BackColor = System.Drawing.Color.White
-        Me.Button2.CustomStyle = "F"
-        Me.Button2.FlatStyle = Gizmox.WebGUI.Forms.FlatStyle.Flat
-        Me.Button2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button2.ForeColor = System.Drawing.Color.Blue
-        Me.Button2.Location = New System.Drawing.Point(822, 23)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(111, 23)
-        Me.Button2.TabIndex = 1
-        Me.Button2.Text = "Documentos"
-        Me.Button2.Visible = False
+        Me.btnDocumentos.BackColor = System.Drawing.Color.White
+        Me.btnDocumentos.CustomStyle = "F"
+        Me.btnDocumentos.FlatStyle = Gizmox.WebGUI.Forms.FlatStyle.Flat
+        Me.btnDocumentos.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnDocumentos.ForeColor = System.Drawing.Color.Blue
+        Me.btnDocumentos.Location = New System.Drawing.Point(822, 23)
+        Me.btnDocumentos.Name = "btnDocumentos"
+        Me.btnDocumentos.Size = New System.Drawing.Size(111, 23)
+        Me.btnDocumentos.TabIndex = 1
+        Me.btnDocumentos.Text = "Documentos"
+        Me.btnDocumentos.Visible = False
         '
         'ColumnHeader2
         '
@@ -192,10 +192,10 @@ Partial Class GestaoFormularioDeCandidatura
         '
         'GestaoFormularioDeCandidatura
         '
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnDocumentos)
         Me.Controls.Add(Me.btnConfigEmail)
-        Me.Controls.Add(Me.bntPreview)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnPreview)
+        Me.Controls.Add(Me.btnAdicionarPergunta)
         Me.Controls.Add(Me.lvConfig)
         Me.Size = New System.Drawing.Size(1000, 505)
         Me.Text = "GestaoFormularioDeCandidatura"
@@ -209,10 +209,10 @@ Partial Class GestaoFormularioDeCandidatura
     Friend WithEvents colApagar As Gizmox.WebGUI.Forms.ColumnHeader
     Friend WithEvents ColumnHeader1 As Gizmox.WebGUI.Forms.ColumnHeader
     Friend WithEvents lvConfig As Gizmox.WebGUI.Forms.ListView
-    Friend WithEvents Button1 As Gizmox.WebGUI.Forms.Button
-    Friend WithEvents bntPreview As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents btnAdicionarPergunta As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents btnPreview As Gizmox.WebGUI.Forms.Button
     Friend WithEvents btnConfigEmail As Gizmox.WebGUI.Forms.Button
-    Friend WithEvents Button2 As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents btnDocumentos As Gizmox.WebGUI.Forms.Button
     Friend WithEvents ColumnHeader2 As Gizmox.WebGUI.Forms.ColumnHeader
     Friend WithEvents ContextMenu1 As Gizmox.WebGUI.Forms.ContextMenu
     Friend WithEvents miSubirSeccao As Gizmox.WebGUI.Forms.MenuItem

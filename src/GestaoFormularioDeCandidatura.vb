@@ -108,7 +108,7 @@ Public Class GestaoFormularioDeCandidatura
 		lvConfig.Items.Add(litem)
 	End Sub
 
-	Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+	Private Sub btnAdicionarPergunta_Click(sender As System.Object, e As System.EventArgs) Handles btnAdicionarPergunta.Click
         Dim p As New ConfiguracaoPerguntas
         p.Tipo = TipoReposta.Texto
         ' A fresh UID lets NovaLinha tell a new question from an edited one.
@@ -155,7 +155,7 @@ Public Class GestaoFormularioDeCandidatura
 		ConfigDadosExtraPreInscricao.Save(SessionHelper.GetFromSession.AnoLectivo.Inteiro, q)
 	End Sub
 
-	Private Sub lvConfig_Click(sender As System.Object, e As System.EventArgs) Handles lvConfig.DoubleClick
+	Private Sub lvConfig_DoubleClick(sender As System.Object, e As System.EventArgs) Handles lvConfig.DoubleClick
 		Dim lselected = lvConfig.SelectedItem
 		If lselected Is Nothing Then Exit Sub
 
@@ -185,7 +185,7 @@ Public Class GestaoFormularioDeCandidatura
 		ConfigDadosExtraPreInscricao.Save(SessionHelper.GetFromSession.AnoLectivo.Inteiro, q)
 	End Sub
 
-    Private Sub bntPreview_Click(sender As System.Object, e As System.EventArgs) Handles bntPreview.Click
+    Private Sub btnPreview_Click(sender As System.Object, e As System.EventArgs) Handles btnPreview.Click
         Dim f As New JResponder
         f.PopulateForm(q, Nothing, False)
 		f.ShowDialog()
@@ -197,7 +197,7 @@ Public Class GestaoFormularioDeCandidatura
 		f.Show()
 	End Sub
 
-	Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+	Private Sub btnDocumentos_Click(sender As System.Object, e As System.EventArgs) Handles btnDocumentos.Click
 		Dim f As New JConfigDocumentosCandidaturas
 		f.PopulateForm()
 		f.Show()

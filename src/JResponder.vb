@@ -145,7 +145,7 @@ Public Class JResponder
     ''' Missing answers are checked before invalid ones, and either check stops the save before
     ''' anything is written.
     ''' </summary>
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles btnGravar.Click
+    Private Sub btnGravar_Click(sender As System.Object, e As System.EventArgs) Handles btnGravar.Click
 
         Dim perguntasEmFalta = PerguntasProResponder()
         If perguntasEmFalta.Count > 0 Then

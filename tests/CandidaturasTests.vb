@@ -187,11 +187,11 @@ Public Class CandidaturasTests
         Assert.Equal("ConvertIdent", Celula(g, IDENT, 0))
     End Sub
 
-    ''' <summary>Button1, then the saved Candidaturas.xls read back: its rows as text.</summary>
+    ''' <summary>btnExportarExcel, then the saved Candidaturas.xls read back: its rows as text.</summary>
     Private Shared Function Exportar(g As GestaoCandidatura) As String()()
         Dim ficheiro = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Exportacoes", "Candidaturas.xls")
         File.Delete(ficheiro)
-        g.Button1.PerformClick()
+        g.btnExportarExcel.PerformClick()
         Assert.Equal("O ficheiro foi guardado em " & ficheiro, Mensagem())
         Using s = File.OpenRead(ficheiro)
             Dim folha = New NPOI.HSSF.UserModel.HSSFWorkbook(s).GetSheet("Candidaturas")

@@ -61,7 +61,7 @@ Public Class QuestionarioTests
     <Fact>
     Public Sub AcrescentarUmaPerguntaNumaSeccaoNovaComOpcoesGuardaENaArrancaDeNovo()
         Dim gf = Separador()
-        gf.Button1.PerformClick()
+        gf.btnAdicionarPergunta.PerformClick()
         Dim f = Aberto(Of JInserirEditarPergunta)()
         f.cbxSeccao.Text = "Saúde"
         f.txtPergunta.Text = "Alergias"
@@ -99,7 +99,7 @@ Public Class QuestionarioTests
         ConfigDadosExtraPreInscricao.Save(2026, New Questionario With {.UID = "vazio", .AnoLetivo = 2026})
         Dim gf = Separador()
         For Each sp In {"Aluno|Peso", "Saúde|Alergias", "Aluno|Altura"}
-            gf.Button1.PerformClick()
+            gf.btnAdicionarPergunta.PerformClick()
             Dim f = Aberto(Of JInserirEditarPergunta)()
             f.cbxSeccao.Text = sp.Split("|"c)(0)
             f.txtPergunta.Text = sp.Split("|"c)(1)
@@ -119,7 +119,7 @@ Public Class QuestionarioTests
     <Fact>
     Public Sub UmaPerguntaSemSeccaoNemTextoNaoSeGrava()
         Dim gf = Separador()
-        gf.Button1.PerformClick()
+        gf.btnAdicionarPergunta.PerformClick()
         Achar(Of Button)(Aberto(Of JInserirEditarPergunta)(), "btnGravar").PerformClick()
         Assert.Contains("-O campo secção esta vazio", Mensagem())
         Assert.Contains("-O campo pergunta esta vazio", Mensagem())

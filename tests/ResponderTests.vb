@@ -14,7 +14,7 @@ Public Class ResponderTests
     End Sub
 
     Private Shared Function PreVisualizar() As JResponder
-        Menu(AbrirJanelaPrincipal()).GestaoFormularioDeCandidatura1.bntPreview.PerformClick()
+        Menu(AbrirJanelaPrincipal()).GestaoFormularioDeCandidatura1.btnPreview.PerformClick()
         Return Aberto(Of JResponder)()
     End Function
 
