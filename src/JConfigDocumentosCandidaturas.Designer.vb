@@ -26,7 +26,7 @@ Partial Class JConfigDocumentosCandidaturas
         Me.btnGravar = New Gizmox.WebGUI.Forms.Button()
         Me.btnAdicionar = New Gizmox.WebGUI.Forms.Button()
         Me.DGCandidaturas = New Gizmox.WebGUI.Forms.DataGridView()
-        Me.DGCNumero = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn()
+        Me.DGCDocumento = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn()
         Me.DGCApagar = New Gizmox.WebGUI.Forms.DataGridViewImageColumn()
         Me.dgcsc = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn()
         CType(Me.DGCandidaturas, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -82,7 +82,7 @@ Partial Class JConfigDocumentosCandidaturas
         DataGridViewCellStyle8.WrapMode = Gizmox.WebGUI.Forms.DataGridViewTriState.[True]
         Me.DGCandidaturas.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.DGCandidaturas.ColumnHeadersHeight = 20
-        Me.DGCandidaturas.Columns.AddRange(New Gizmox.WebGUI.Forms.DataGridViewColumn() {Me.DGCNumero, Me.DGCApagar, Me.dgcsc})
+        Me.DGCandidaturas.Columns.AddRange(New Gizmox.WebGUI.Forms.DataGridViewColumn() {Me.DGCDocumento, Me.DGCApagar, Me.dgcsc})
         Me.DGCandidaturas.CustomTemplate = "NoAlternatingRows"
         Me.DGCandidaturas.Location = New System.Drawing.Point(9, 35)
         Me.DGCandidaturas.Name = "DGCandidaturas"
@@ -99,11 +99,11 @@ Partial Class JConfigDocumentosCandidaturas
         Me.DGCandidaturas.TabIndex = 0
         Me.DGCandidaturas.UseInternalPaging = False
         '
-        'DGCNumero
+        'DGCDocumento
         '
-        Me.DGCNumero.AutoSizeMode = Gizmox.WebGUI.Forms.DataGridViewAutoSizeColumnMode.Fill
-        Me.DGCNumero.HeaderText = "Documento"
-        Me.DGCNumero.Name = "DGCNumero"
+        Me.DGCDocumento.AutoSizeMode = Gizmox.WebGUI.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.DGCDocumento.HeaderText = "Documento"
+        Me.DGCDocumento.Name = "DGCDocumento"
         '
         'DGCApagar
         '
@@ -135,7 +135,7 @@ Partial Class JConfigDocumentosCandidaturas
     Private WithEvents btnGravar As Gizmox.WebGUI.Forms.Button
     Private WithEvents btnAdicionar As Gizmox.WebGUI.Forms.Button
     Private WithEvents DGCandidaturas As Gizmox.WebGUI.Forms.DataGridView
-    Friend WithEvents DGCNumero As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGCDocumento As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DGCApagar As Gizmox.WebGUI.Forms.DataGridViewImageColumn
     Friend WithEvents dgcsc As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
 End Class

@@ -28,8 +28,8 @@ Public Class JConfigDocumentosCandidaturas
         For Each row As DataGridViewRow In DGCandidaturas.Rows
             ' The first blank name shows a warning and exits before saving anything, so rows added
             ' empty by Adicionar must be filled first.
-            If row.Cells(DGCNumero.Index).Value = "" Then MyMsg.W("Existem campo vazios") : Exit Sub
-            documentos.Add(row.Cells(DGCNumero.Index).Value)
+            If row.Cells(DGCDocumento.Index).Value = "" Then MyMsg.W("Existem campo vazios") : Exit Sub
+            documentos.Add(row.Cells(DGCDocumento.Index).Value)
         Next
 
         ConfigDocumentosService.Save(documentos)

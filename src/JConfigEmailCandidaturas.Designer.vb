@@ -26,7 +26,7 @@ Partial Class JConfigEmailCandidaturas
         Me.btnGravar = New Gizmox.WebGUI.Forms.Button
         Me.btnAdicionar = New Gizmox.WebGUI.Forms.Button
         Me.DGCandidaturas = New Gizmox.WebGUI.Forms.DataGridView
-        Me.DGCNumero = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+        Me.DGCNome = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
         Me.DGCEmail = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
         Me.DGCApagar = New Gizmox.WebGUI.Forms.DataGridViewImageColumn
         Me.dgcsc = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
@@ -83,7 +83,7 @@ Partial Class JConfigEmailCandidaturas
         DataGridViewCellStyle11.WrapMode = Gizmox.WebGUI.Forms.DataGridViewTriState.True
         Me.DGCandidaturas.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle11
         Me.DGCandidaturas.ColumnHeadersHeight = 20
-        Me.DGCandidaturas.Columns.AddRange(New Gizmox.WebGUI.Forms.DataGridViewColumn() {Me.DGCNumero, Me.DGCEmail, Me.DGCApagar, Me.dgcsc})
+        Me.DGCandidaturas.Columns.AddRange(New Gizmox.WebGUI.Forms.DataGridViewColumn() {Me.DGCNome, Me.DGCEmail, Me.DGCApagar, Me.dgcsc})
         Me.DGCandidaturas.CustomTemplate = "NoAlternatingRows"
         Me.DGCandidaturas.Location = New System.Drawing.Point(9, 35)
         Me.DGCandidaturas.Name = "DGCandidaturas"
@@ -100,11 +100,11 @@ Partial Class JConfigEmailCandidaturas
         Me.DGCandidaturas.TabIndex = 0
         Me.DGCandidaturas.UseInternalPaging = False
         '
-        'DGCNumero
+        'DGCNome
         '
-        Me.DGCNumero.AutoSizeMode = Gizmox.WebGUI.Forms.DataGridViewAutoSizeColumnMode.Fill
-        Me.DGCNumero.HeaderText = "Destinatário"
-        Me.DGCNumero.Name = "DGCNumero"
+        Me.DGCNome.AutoSizeMode = Gizmox.WebGUI.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.DGCNome.HeaderText = "Destinatário"
+        Me.DGCNome.Name = "DGCNome"
         '
         'DGCEmail
         '
@@ -142,7 +142,7 @@ Partial Class JConfigEmailCandidaturas
     Private WithEvents btnGravar As Gizmox.WebGUI.Forms.Button
     Private WithEvents btnAdicionar As Gizmox.WebGUI.Forms.Button
     Private WithEvents DGCandidaturas As Gizmox.WebGUI.Forms.DataGridView
-    Friend WithEvents DGCNumero As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGCNome As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DGCEmail As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DGCApagar As Gizmox.WebGUI.Forms.DataGridViewImageColumn
     Friend WithEvents dgcsc As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn

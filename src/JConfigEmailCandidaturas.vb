@@ -33,14 +33,14 @@ Public Class JConfigEmailCandidaturas
         Dim novoConfigEmail As ConfigEmailsCandidaturas
         For Each linha As DataGridViewRow In DGCandidaturas.Rows
             ' One row with an empty name or email cancels the whole save, and nothing is written.
-            If linha.Cells(DGCNumero.Index).Value = "" OrElse linha.Cells(DGCEmail.Index).Value = "" Then
+            If linha.Cells(DGCNome.Index).Value = "" OrElse linha.Cells(DGCEmail.Index).Value = "" Then
                 MyMsg.W("Existem campo vazios")
                 Exit Sub
             End If
             ' The object loaded or created for this row is updated in place with the edited cell
             ' values.
             novoConfigEmail = TryCast(linha.Tag, ConfigEmailsCandidaturas)
-            novoConfigEmail.Nome = linha.Cells(DGCNumero.Index).Value
+            novoConfigEmail.Nome = linha.Cells(DGCNome.Index).Value
             novoConfigEmail.Email = linha.Cells(DGCEmail.Index).Value
             listConfigEmails.Add(novoConfigEmail)
         Next

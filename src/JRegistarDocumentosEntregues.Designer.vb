@@ -25,8 +25,8 @@ Partial Class JRegistarDocumentosEntregues
         Me.ToolTip1 = New Gizmox.WebGUI.Forms.ToolTip
         Me.btnGravar = New Gizmox.WebGUI.Forms.Button
         Me.DGCandidaturas = New Gizmox.WebGUI.Forms.DataGridView
-        Me.DGCNumero = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
-        Me.DGCEntrege = New Gizmox.WebGUI.Forms.DataGridViewCheckBoxColumn
+        Me.DGCDocumento = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+        Me.DGCEntregue = New Gizmox.WebGUI.Forms.DataGridViewCheckBoxColumn
         Me.dgcsc = New Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
         CType(Me.DGCandidaturas, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -68,7 +68,7 @@ Partial Class JRegistarDocumentosEntregues
         DataGridViewCellStyle2.WrapMode = Gizmox.WebGUI.Forms.DataGridViewTriState.[True]
         Me.DGCandidaturas.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.DGCandidaturas.ColumnHeadersHeight = 20
-        Me.DGCandidaturas.Columns.AddRange(New Gizmox.WebGUI.Forms.DataGridViewColumn() {Me.DGCNumero, Me.DGCEntrege, Me.dgcsc})
+        Me.DGCandidaturas.Columns.AddRange(New Gizmox.WebGUI.Forms.DataGridViewColumn() {Me.DGCDocumento, Me.DGCEntregue, Me.dgcsc})
         Me.DGCandidaturas.CustomTemplate = "NoAlternatingRows"
         Me.DGCandidaturas.Location = New System.Drawing.Point(9, 21)
         Me.DGCandidaturas.Name = "DGCandidaturas"
@@ -85,17 +85,17 @@ Partial Class JRegistarDocumentosEntregues
         Me.DGCandidaturas.TabIndex = 0
         Me.DGCandidaturas.UseInternalPaging = False
         '
-        'DGCNumero
+        'DGCDocumento
         '
-        Me.DGCNumero.AutoSizeMode = Gizmox.WebGUI.Forms.DataGridViewAutoSizeColumnMode.Fill
-        Me.DGCNumero.HeaderText = "Documento"
-        Me.DGCNumero.Name = "DGCNumero"
+        Me.DGCDocumento.AutoSizeMode = Gizmox.WebGUI.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.DGCDocumento.HeaderText = "Documento"
+        Me.DGCDocumento.Name = "DGCDocumento"
         '
-        'DGCEntrege
+        'DGCEntregue
         '
-        Me.DGCEntrege.HeaderText = " "
-        Me.DGCEntrege.Name = "DGCEntrege"
-        Me.DGCEntrege.Width = 20
+        Me.DGCEntregue.HeaderText = " "
+        Me.DGCEntregue.Name = "DGCEntregue"
+        Me.DGCEntregue.Width = 20
         '
         'dgcsc
         '
@@ -119,7 +119,7 @@ Partial Class JRegistarDocumentosEntregues
     Private WithEvents ToolTip1 As Gizmox.WebGUI.Forms.ToolTip
     Private WithEvents btnGravar As Gizmox.WebGUI.Forms.Button
     Private WithEvents DGCandidaturas As Gizmox.WebGUI.Forms.DataGridView
-    Friend WithEvents DGCNumero As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGCDocumento As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
     Friend WithEvents dgcsc As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents DGCEntrege As Gizmox.WebGUI.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DGCEntregue As Gizmox.WebGUI.Forms.DataGridViewCheckBoxColumn
 End Class

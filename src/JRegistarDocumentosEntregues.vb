@@ -27,8 +27,8 @@ Public Class JRegistarDocumentosEntregues
         ' handlers receive a new list.
         Dim documentos As New List(Of String)
         For Each linha As DataGridViewRow In DGCandidaturas.Rows
-            If CBool(linha.Cells(DGCEntrege.Index).Value) Then
-                documentos.Add(linha.Cells(Me.DGCNumero.Index).Value.ToString)
+            If CBool(linha.Cells(DGCEntregue.Index).Value) Then
+                documentos.Add(linha.Cells(Me.DGCDocumento.Index).Value.ToString)
             End If
         Next
         RaiseEvent AlterouDocumentosApresentados(documentos)

@@ -251,8 +251,8 @@ Public Class CandidaturasTests
         f.PopulateForm(New List(Of String) From {"Fotografia"})
         f.ShowDialog()
         Dim linhas = Achar(Of DataGridView)(f, "DGCandidaturas").Rows.Cast(Of DataGridViewRow).ToList()
-        Assert.Equal({False, False, True}, linhas.Select(Function(r) CBool(r.Cells(f.DGCEntrege.Index).Value)))
-        linhas(0).Cells(f.DGCEntrege.Index).Value = True
+        Assert.Equal({False, False, True}, linhas.Select(Function(r) CBool(r.Cells(f.DGCEntregue.Index).Value)))
+        linhas(0).Cells(f.DGCEntregue.Index).Value = True
         Achar(Of Button)(f, "btnGravar").PerformClick()
         Assert.Equal({"Cartão de cidadão", "Fotografia"}, recebidos)
     End Sub

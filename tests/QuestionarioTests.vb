@@ -229,7 +229,7 @@ Public Class QuestionarioTests
         Assert.Equal("Existem campo vazios", Mensagem())
         Responder("OK")
         Assert.Empty(ConfigEmailsService.Get())
-        Grelha(f).Rows(0).Cells(f.DGCNumero.Index).Value = "Secretaria"
+        Grelha(f).Rows(0).Cells(f.DGCNome.Index).Value = "Secretaria"
         Grelha(f).Rows(0).Cells(f.DGCEmail.Index).Value = "secretaria@escola.pt"
         Achar(Of Button)(f, "btnGravar").PerformClick()
         Assert.Equal("secretaria@escola.pt", ConfigEmailsService.Get().Single().Email)
@@ -252,9 +252,9 @@ Public Class QuestionarioTests
         Achar(Of Button)(f, "btnGravar").PerformClick()
         Assert.Equal("Existem campo vazios", Mensagem())
         Responder("OK")
-        Grelha(f).Rows(0).Cells(f.DGCNumero.Index).Value = "Cartão de cidadão"
+        Grelha(f).Rows(0).Cells(f.DGCDocumento.Index).Value = "Cartão de cidadão"
         Achar(Of Button)(f, "btnAdicionar").PerformClick()
-        Grelha(f).Rows(1).Cells(f.DGCNumero.Index).Value = "Boletim de vacinas"
+        Grelha(f).Rows(1).Cells(f.DGCDocumento.Index).Value = "Boletim de vacinas"
         Achar(Of Button)(f, "btnGravar").PerformClick()
         Assert.Equal({"Cartão de cidadão", "Boletim de vacinas"}, ConfigDocumentosService.Get())
 
