@@ -20,21 +20,21 @@ Partial Class JEditaCelulaGrid
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.ToolTip1 = New Gizmox.WebGUI.Forms.ToolTip
-        Me.txtPeso = New Gizmox.WebGUI.Forms.TextBox
+        Me.txtValor = New Gizmox.WebGUI.Forms.TextBox
         Me.SuspendLayout()
         '
-        'txtPeso
+        'txtValor
         '
-        Me.txtPeso.AllowDrag = False
-        Me.txtPeso.Location = New System.Drawing.Point(38, 24)
-        Me.txtPeso.Name = "txtPeso"
-        Me.txtPeso.Size = New System.Drawing.Size(147, 20)
-        Me.txtPeso.TabIndex = 0
+        Me.txtValor.AllowDrag = False
+        Me.txtValor.Location = New System.Drawing.Point(38, 24)
+        Me.txtValor.Name = "txtValor"
+        Me.txtValor.Size = New System.Drawing.Size(147, 20)
+        Me.txtValor.TabIndex = 0
         '
         'JEditaCelulaGrid
         '
         Me.BackColor = System.Drawing.Color.White
-        Me.Controls.Add(Me.txtPeso)
+        Me.Controls.Add(Me.txtValor)
         Me.CustomTemplate = "PopUpMove"
         Me.FormBorderStyle = Gizmox.WebGUI.Forms.FormBorderStyle.FixedToolWindow
         Me.Size = New System.Drawing.Size(216, 67)
@@ -43,5 +43,5 @@ Partial Class JEditaCelulaGrid
 
     End Sub
     Private WithEvents ToolTip1 As Gizmox.WebGUI.Forms.ToolTip
-    Friend WithEvents txtPeso As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txtValor As Gizmox.WebGUI.Forms.TextBox
 End Class

@@ -16,20 +16,20 @@ Public Class JEditaCelulaGrid
         Me.Linha = linha
         Me.Coluna = coluna
 
-        Me.txtPeso.Text = valor
+        Me.txtValor.Text = valor
 
         If numerico Then
-            Me.txtPeso.Validator = Utils.PositiveIntegerComVazios
+            Me.txtValor.Validator = Utils.PositiveIntegerComVazios
         End If
     End Sub
 
-    Private Sub txtPeso_EnterKeyDown(ByVal objSender As Object, ByVal objArgs As Gizmox.WebGUI.Forms.KeyEventArgs) Handles txtPeso.EnterKeyDown
+    Private Sub txtValor_EnterKeyDown(ByVal objSender As Object, ByVal objArgs As Gizmox.WebGUI.Forms.KeyEventArgs) Handles txtValor.EnterKeyDown
         ' Enter on an empty box does nothing, and the popup stays open.
-        If txtPeso.Text = "" Then
+        If txtValor.Text = "" Then
             Exit Sub
         End If
         ' Raised before closing so the handler runs while the popup still exists.
-        RaiseEvent InserirValor(Coluna, Linha, txtPeso.Text)
+        RaiseEvent InserirValor(Coluna, Linha, txtValor.Text)
         Me.Close()
         Me.Dispose()
         Me.DisposeChildren()

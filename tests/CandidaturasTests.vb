@@ -263,9 +263,9 @@ Public Class CandidaturasTests
         AddHandler f.InserirValor, Sub(c, l, v) recebido = c & "/" & l & "/" & v
         f.PopulateForm(2, 5, True, "12")
         f.ShowDialog()
-        f.txtPeso.Text = "3x"
-        f.txtPeso.Text &= "0"
-        Invocar(f.txtPeso, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        f.txtValor.Text = "3x"
+        f.txtValor.Text &= "0"
+        Invocar(f.txtValor, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal("2/5/120", recebido)
         Assert.Null(Aberto(Of JEditaCelulaGrid)())
     End Sub
