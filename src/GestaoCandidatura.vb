@@ -321,7 +321,7 @@ Public Class GestaoCandidatura : Inherits InovarMais.Core.Web.UserControlBase
     Private Sub Generate_Excel()
 
         Dim Controlos As List(Of PretyXLS.Cell()) = New List(Of PretyXLS.Cell())
-        Dim currLine As Short = 64
+        Dim currColor As Short = IndexedColors.Automatic.Index
         Dim currAlignment As NPOI.SS.UserModel.HorizontalAlignment = HorizontalAlignment.CENTER
         Dim currHeight = 10
         Dim PxLFile As New PretyXLS
@@ -332,14 +332,14 @@ Public Class GestaoCandidatura : Inherits InovarMais.Core.Web.UserControlBase
         Dim row As New List(Of PretyXLS.Cell)
         ' Blank cells sit above Data, Numero and Obs, so the section titles start over the first
         ' question column.
-        row.Add(New PretyXLS.Cell("", 1, currLine, currAlignment))
-        row.Add(New PretyXLS.Cell("", 1, currLine, currAlignment))
-        row.Add(New PretyXLS.Cell("", 1, currLine, currAlignment))
+        row.Add(New PretyXLS.Cell("", 1, currColor, currAlignment))
+        row.Add(New PretyXLS.Cell("", 1, currColor, currAlignment))
+        row.Add(New PretyXLS.Cell("", 1, currColor, currAlignment))
 
         Dim rw As New List(Of PretyXLS.Cell)
-        rw.Add(New PretyXLS.Cell("Data", 1, currLine, currAlignment))
-        rw.Add(New PretyXLS.Cell("Numero", 1, currLine, currAlignment))
-        rw.Add(New PretyXLS.Cell("Obs", 1, currLine, currAlignment))
+        rw.Add(New PretyXLS.Cell("Data", 1, currColor, currAlignment))
+        rw.Add(New PretyXLS.Cell("Numero", 1, currColor, currAlignment))
+        rw.Add(New PretyXLS.Cell("Obs", 1, currColor, currAlignment))
 
         Dim seccoesCount = 0
         For Each seccao In confDadosExtra.Seccoes.OrderBy(Function(x) x.Ordem)
@@ -348,19 +348,19 @@ Public Class GestaoCandidatura : Inherits InovarMais.Core.Web.UserControlBase
             For Each pergunta In seccao.Perguntas.OrderBy(Function(x) x.Ordem)
                 ' A geographic question takes three columns: district, municipality and parish.
                 If pergunta.Tipo = TipoReposta.LocalizacaoGeografica Then
-                    rwSeccao.Add(New PretyXLS.Cell(pergunta.Pergunta & "-Distrito", 1, currLine, currAlignment))
-                    rwSeccao.Add(New PretyXLS.Cell(pergunta.Pergunta & "-Concelho", 1, currLine, currAlignment))
-                    rwSeccao.Add(New PretyXLS.Cell(pergunta.Pergunta & "-Freguesia", 1, currLine, currAlignment))
+                    rwSeccao.Add(New PretyXLS.Cell(pergunta.Pergunta & "-Distrito", 1, currColor, currAlignment))
+                    rwSeccao.Add(New PretyXLS.Cell(pergunta.Pergunta & "-Concelho", 1, currColor, currAlignment))
+                    rwSeccao.Add(New PretyXLS.Cell(pergunta.Pergunta & "-Freguesia", 1, currColor, currAlignment))
                 Else
-                    rwSeccao.Add(New PretyXLS.Cell(pergunta.Pergunta, 1, currLine, currAlignment))
+                    rwSeccao.Add(New PretyXLS.Cell(pergunta.Pergunta, 1, currColor, currAlignment))
                 End If
 
             Next
             rw.AddRange(rwSeccao)
             ' Sections alternate between two colours so neighbouring sections can be told apart.
             Dim rest = seccoesCount Mod 2
-            Dim seccColor As Short = 22
-            If rest <> 0 Then seccColor = 55
+            Dim seccColor As Short = IndexedColors.Grey25Percent.Index
+            If rest <> 0 Then seccColor = IndexedColors.Grey40Percent.Index
             ' The section cell covers as many columns as its questions produced. For example, two
             ' plain questions plus one geographic question give 5 columns.
             row.Add(New PretyXLS.Cell(seccao.Seccao, rwSeccao.Count, seccColor, currAlignment))
@@ -376,9 +376,9 @@ Public Class GestaoCandidatura : Inherits InovarMais.Core.Web.UserControlBase
 
 
             Dim rowData As New List(Of PretyXLS.Cell)
-            rowData.Add(New PretyXLS.Cell(CStr(candidatura.Data), 1, currLine, currAlignment))
-            rowData.Add(New PretyXLS.Cell(CStr(candidatura.NumeroDeInscricao), 1, currLine, currAlignment))
-            rowData.Add(New PretyXLS.Cell(candidatura.Observacoes, 1, currLine, currAlignment))
+            rowData.Add(New PretyXLS.Cell(CStr(candidatura.Data), 1, currColor, currAlignment))
+            rowData.Add(New PretyXLS.Cell(CStr(candidatura.NumeroDeInscricao), 1, currColor, currAlignment))
+            rowData.Add(New PretyXLS.Cell(candidatura.Observacoes, 1, currColor, currAlignment))
             ' Sections and questions must be walked in the same Ordem order as the header rows, or
             ' the answers would land under the wrong titles.
             For Each seccao In confDadosExtra.Seccoes.OrderBy(Function(x) x.Ordem)
@@ -389,14 +389,14 @@ Public Class GestaoCandidatura : Inherits InovarMais.Core.Web.UserControlBase
                         ' A missing location is replaced by an empty one, so three cells are still
                         ' written and the columns stay aligned.
                         If fregSec Is Nothing Then fregSec = New NaturalidadeResidencia
-                        rowData.Add(New PretyXLS.Cell(fregSec.Distrito, 1, currLine, currAlignment))
-                        rowData.Add(New PretyXLS.Cell(fregSec.Concelho, 1, currLine, currAlignment))
-                        rowData.Add(New PretyXLS.Cell(fregSec.Freguesia, 1, currLine, currAlignment))
+                        rowData.Add(New PretyXLS.Cell(fregSec.Distrito, 1, currColor, currAlignment))
+                        rowData.Add(New PretyXLS.Cell(fregSec.Concelho, 1, currColor, currAlignment))
+                        rowData.Add(New PretyXLS.Cell(fregSec.Freguesia, 1, currColor, currAlignment))
 
                     Else
                         ' A missing answer becomes an empty cell for the same reason.
                         Dim resp As String = Dictionaries.Try(Of String, String)(candidatura.Questionario.Respostas, pergunta.UID, "")
-                        rowData.Add(New PretyXLS.Cell(resp, 1, currLine, currAlignment))
+                        rowData.Add(New PretyXLS.Cell(resp, 1, currColor, currAlignment))
                     End If
 
                 Next

@@ -8,7 +8,7 @@ Namespace Global.ManageExcel
     ''' <summary>An .xls workbook built from rows of cells, each cell spanning columns and coloured.</summary>
     Public Class PretyXLS
 
-        ''' <summary>Colour index 64 is the automatic colour: no fill.</summary>
+        ''' <summary>A cell in the automatic colour (IndexedColors.Automatic) gets no fill.</summary>
         Public Class Cell
             Public Property Text As String
             Public Property Colunas As Integer
