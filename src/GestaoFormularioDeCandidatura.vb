@@ -73,9 +73,8 @@ Public Class GestaoFormularioDeCandidatura
 		Dim cbxAtivo As New CheckBox()
 		cbxAtivo.Name = "cbxAtivo"
 		cbxAtivo.CheckAlign = ContentAlignment.MiddleCenter
-		cbxAtivo.Tag = litem
 		cbxAtivo.Checked = p.Ativa
-		' The Tag ends up holding the question, which the checkbox handlers cast back.
+		' The Tag holds the question, which the checkbox handlers cast back.
 		cbxAtivo.Tag = p
 		AddHandler cbxAtivo.CheckedChanged, AddressOf UpdatePerguntaAtiva
 		litem.SubItems.Add(cbxAtivo)
@@ -84,7 +83,6 @@ Public Class GestaoFormularioDeCandidatura
 		Dim cbxObrigatoria As New CheckBox()
 		cbxObrigatoria.Name = "cbxObrigatoria"
 		cbxObrigatoria.CheckAlign = ContentAlignment.MiddleCenter
-		cbxObrigatoria.Tag = litem
 		cbxObrigatoria.Checked = p.RespostaObrigatoria
 		cbxObrigatoria.Tag = p
 		AddHandler cbxObrigatoria.CheckedChanged, AddressOf UpdatePerguntaObrigatoria
@@ -216,10 +214,8 @@ Public Class GestaoFormularioDeCandidatura
 		Dim seccao = q.Seccoes.FirstOrDefault(Function(x) x.Seccao = c.Seccao)
         If seccao Is Nothing Then Exit Sub
 
-		Dim perguntasASeremApagadas = seccao.Perguntas.Where(Function(x) x.UID = c.UID)
-
 		' Removes every question in that section that shares the UID.
-		Dim deletedItemsCount = seccao.Perguntas.RemoveAll(Function(x) x.UID = c.UID)
+		seccao.Perguntas.RemoveAll(Function(x) x.UID = c.UID)
 		ConfigDadosExtraPreInscricao.Save(SessionHelper.GetFromSession.AnoLectivo.Inteiro, q)
 		FillListView()
 	End Sub

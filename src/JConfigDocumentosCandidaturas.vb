@@ -51,8 +51,6 @@ Public Class JConfigDocumentosCandidaturas
 
         If e.ColumnIndex <> DGCApagar.Index Then Exit Sub
 
-        Dim linha As DataGridViewRow = DGCandidaturas.Rows(e.RowIndex)
-
         ' The row is removed only if the user confirms; its index is handed to ApagaLinha.
         MyMsg.YN("Deseja apagar o registo selecionado", AddressOf ApagaLinha, e.RowIndex)
 

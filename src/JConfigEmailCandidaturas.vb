@@ -52,23 +52,20 @@ Public Class JConfigEmailCandidaturas
     End Sub
 
     Private Sub btnAdicionar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdicionar.Click
-        Dim cand As ConfigEmailsCandidaturas
         Dim config As New ConfigEmailsCandidaturas
         config.Nome = ""
         config.Email = ""
-        cand = config
-        DGCandidaturas.Rows.Add(cand.Nome, cand.Email)
+        DGCandidaturas.Rows.Add(config.Nome, config.Email)
         ' The blank entry is tagged like a loaded row so the save loop can treat every row alike.
-        DGCandidaturas.LastRow.Tag = cand
+        DGCandidaturas.LastRow.Tag = config
     End Sub
 
     '/ Eventos Grelha
     Private Sub DGCandidaturas_CellClick(ByVal sender As Object, ByVal e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DGCandidaturas.CellClick
         If DGCandidaturas.SkipCellClick(e) Then Exit Sub
         If e.ColumnIndex <> DGCApagar.Index Then Exit Sub
-        Dim row As DataGridViewRow = Me.DGCandidaturas.Rows(e.RowIndex)
         ' The row index is taken now and handed to ApagaLinha once the user confirms.
-        MyMsg.YN("Deseja apagar o registo selecionado", AddressOf Me.ApagaLinha, CType(e.RowIndex, Object))
+        MyMsg.YN("Deseja apagar o registo selecionado", AddressOf Me.ApagaLinha, e.RowIndex)
     End Sub
 
     Public Sub ApagaLinha(ByVal indexLinha As Integer)

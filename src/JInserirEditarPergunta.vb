@@ -10,7 +10,6 @@ Public Class JInserirEditarPergunta
 #Region "Declarations"
 
     Private p As ConfiguracaoPerguntas
-    Private isNew As Boolean
     Private seccoes As List(Of String)
     Public Event Grava(seccao As String, p As ConfiguracaoPerguntas)
     Private cbxPreenchida As Boolean = False
@@ -31,7 +30,6 @@ Public Class JInserirEditarPergunta
 
         Me.seccoes = seccoes
         Me.p = p
-        isNew = isNew
         ' The dirty warning stays off while the controls are filled from p, and is switched back
         ' on at the end.
         dirtyWarning.SetWarningsToEnableTo(False)
@@ -161,12 +159,10 @@ Public Class JInserirEditarPergunta
     End Sub
 
     Private Sub dgvOpcoes_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvOpcoes.CellClick
-        Dim indexRegisto As Integer = e.RowIndex
-
         ' Column 1 is the delete icon column, so this depends on the column order set in the
         ' designer. Its header and the empty row for a new option hold no option to delete.
         If e.ColumnIndex = 1 AndAlso Not dgvOpcoes.SkipCellClick(e) AndAlso Not dgvOpcoes.Rows(e.RowIndex).IsNewRow Then 'significa que o utilizador clicou na imagem
-            MyMsg.YN("Deseja remover o registo selecionado?", AddressOf RemoverRegistoSelecionado, indexRegisto)
+            MyMsg.YN("Deseja remover o registo selecionado?", AddressOf RemoverRegistoSelecionado, e.RowIndex)
         End If
     End Sub
 

@@ -18,8 +18,6 @@ Public Class JResponder
         Me.q = q
         Me._isReadOnly = isReadOnly
 
-        Dim wrapwidth As Integer = pnlWrap.Width
-
         btnGravar.Visible = (Not isReadOnly)
 
         Dim dictRespostas = If(c Is Nothing, New Dictionary(Of String, String), c.Questionario.Respostas)
@@ -186,7 +184,6 @@ Public Class JResponder
 
         ' The enrolment number is sequential per school year and is taken just before saving.
         Dim nextN = PreInscricoesService.GetNextNumeroByAno(q.AnoLetivo)
-        Dim _NumDeInscricao = nextN
 
         c.NumeroDeInscricao = nextN
         c.AnoLetivo = q.AnoLetivo
