@@ -291,7 +291,7 @@ Public Class GestaoFormularioDeCandidatura
 	''' </summary>
 	Private Sub TrocarOrdemItens(pergunta As ConfiguracaoPerguntas, origem As Integer, destino As Integer)
 		Dim secao = GetSeccao(pergunta)
-        Dim qtPerguntasCount = secao.Perguntas.Max(Function(x) x.Ordem)
+        Dim maxOrdem = secao.Perguntas.Max(Function(x) x.Ordem)
 
 
 		If Math.Abs(origem - destino) <> 1 Then Exit Sub
@@ -299,7 +299,7 @@ Public Class GestaoFormularioDeCandidatura
 		If destino = 0 Then Exit Sub
 		' Moving the last question down gives origem = max and destino = max + 1, so nothing
 		' happens.
-		If origem >= qtPerguntasCount AndAlso destino >= qtPerguntasCount Then Exit Sub
+		If origem >= maxOrdem AndAlso destino >= maxOrdem Then Exit Sub
 
         ' Several questions may share an Ordem, and all of them are swapped.
         Dim p = secao.Perguntas.Where(Function(x) x.Ordem = origem).ToList()
@@ -362,17 +362,17 @@ Public Class GestaoFormularioDeCandidatura
 
 	Private Sub MoveCategoriaParaBaixo(c As ConfiguracaoPerguntas)
 		' Holds the highest section Ordem. A section already at that value stays in place.
-		Dim qtPerguntasCount = q.Seccoes.Max(Function(x) x.Ordem)
+		Dim maxOrdem = q.Seccoes.Max(Function(x) x.Ordem)
 		Dim seccao = GetSeccao(c)
-		If seccao.Ordem = qtPerguntasCount Then Exit Sub
+		If seccao.Ordem = maxOrdem Then Exit Sub
 
 		Dim ordemP = seccao.Ordem
-		Dim ordemparcima = ordemP + 1
+		Dim ordemparabaixo = ordemP + 1
 
 
-		Dim pAntes = q.Seccoes.FirstOrDefault(Function(x) x.Ordem = ordemparcima)
-		If Not pAntes Is Nothing Then pAntes.Ordem = ordemP
-		seccao.Ordem = ordemparcima
+		Dim pDepois = q.Seccoes.FirstOrDefault(Function(x) x.Ordem = ordemparabaixo)
+		If Not pDepois Is Nothing Then pDepois.Ordem = ordemP
+		seccao.Ordem = ordemparabaixo
 
 
 		SaveAndFillListView()
