@@ -7,7 +7,7 @@ Imports InovarServices.Candidaturas.Models
 Imports InovarServices.GLOBAL_
 Imports InovarMais.Core.Web.Extensions.UI
 
-''' <summary>Issue 6: the Candidaturas tab (GestaoCandidatura) and its dialogs.</summary>
+''' <summary>The Candidaturas tab (GestaoCandidatura) and its dialogs.</summary>
 Public Class CandidaturasTests
     Const NIF_ = "df1fdef6-c871-443d-9dc9-c85c7d3f5679", ANO_ = "e7dee2e8-a1d7-4a5d-9665-6d02e3b41f61", MORADA = "6482353a-9ae3-4083-8718-c6a28774b8f8"
     Const NOME = 4, CONSULTAR = 5, OBS = 6, IDENT = 7
