@@ -32,6 +32,11 @@ Namespace Global.InovarServices
             Return LerJson(Of T)(Path.Combine(PastaDados(), nome))
         End Function
 
+        ''' <summary>The list kept in the file of that name, empty when there is none.</summary>
+        Friend Function LerLista(Of T)(nome As String) As List(Of T)
+            Return If(LerFicheiro(Of List(Of T))(nome), New List(Of T))
+        End Function
+
         Friend Sub GravarFicheiro(nome As String, valor As Object)
             File.WriteAllText(Path.Combine(PastaDados(), nome), JsonConvert.SerializeObject(valor, definicoes), New UTF8Encoding(False))
         End Sub

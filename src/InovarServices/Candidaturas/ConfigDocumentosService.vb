@@ -7,7 +7,7 @@ Namespace Global.InovarServices.Candidaturas
         End Sub
 
         Public Shared Function [Get]() As List(Of String)
-            Return If(LerFicheiro(Of List(Of String))("Documentos.json"), New List(Of String))
+            Return LerLista(Of String)("Documentos.json")
         End Function
 
         Public Shared Sub Save(documentos As List(Of String))

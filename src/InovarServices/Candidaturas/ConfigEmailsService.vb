@@ -9,7 +9,7 @@ Namespace Global.InovarServices.Candidaturas
         End Sub
 
         Public Shared Function [Get]() As List(Of ConfigEmailsCandidaturas)
-            Return If(LerFicheiro(Of List(Of ConfigEmailsCandidaturas))("Emails.json"), New List(Of ConfigEmailsCandidaturas))
+            Return LerLista(Of ConfigEmailsCandidaturas)("Emails.json")
         End Function
 
         Public Shared Sub Save(emails As List(Of ConfigEmailsCandidaturas))

@@ -196,7 +196,7 @@ Namespace Global.InovarServices.Candidaturas
         End Sub
 
         Private Shared Function Ler() As List(Of Candidatura)
-            Return If(LerFicheiro(Of List(Of Candidatura))(FICHEIRO), New List(Of Candidatura))
+            Return LerLista(Of Candidatura)(FICHEIRO)
         End Function
 
         Private Shared Sub Gravar(todas As List(Of Candidatura))

@@ -25,7 +25,7 @@ Namespace Global.InovarServices.GLOBAL_
         End Function
 
         Friend Shared Function Ler() As List(Of FichaAluno)
-            Return If(LerFicheiro(Of List(Of FichaAluno))(FICHEIRO), New List(Of FichaAluno))
+            Return LerLista(Of FichaAluno)(FICHEIRO)
         End Function
 
         Friend Shared Sub Gravar(alunos As List(Of FichaAluno))
@@ -75,7 +75,7 @@ Namespace Global.InovarServices.GLOBAL_
         Friend Const FICHEIRO As String = "Registos.json"
 
         Friend Shared Sub Acrescentar(registo As RegistoAcao)
-            Dim registos = If(LerFicheiro(Of List(Of RegistoAcao))(FICHEIRO), New List(Of RegistoAcao))
+            Dim registos = LerLista(Of RegistoAcao)(FICHEIRO)
             registos.Add(registo)
             GravarFicheiro(FICHEIRO, registos)
         End Sub
